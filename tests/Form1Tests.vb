@@ -213,7 +213,7 @@ Public Class Form1Tests
         Dim Credits = Click(Main.Button7).Single()
         Assert.Equal("Form5", Credits("Form"))
         Assert.Equal("CREDITS", Credits("Label1"))
-        Assert.EndsWith("AUTHOR OF THE PROGRAM" & vbCrLf & "© 2024 Luca Bianchi", Credits("Label2").Replace(vbCr, "").Replace(vbLf, vbCrLf))
+        Assert.EndsWith("AUTHOR OF THE PROGRAM" & vbLf & "© 2024 Luca Bianchi", Credits("Label2").Replace(vbCr, ""))
         Assert.Equal(0, Answers.StayedOpen)
     End Sub
 
