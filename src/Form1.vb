@@ -155,7 +155,8 @@ Brute Force non disponibile."
             Button4.Text = "TSP CASUALE"
             Button5.Text = "VERIFICA TSP CON FORZA BRUTA"
             Button6.Text = "ELENCO DISTANZE TSP SCELTO"
-            Button9.Text = "Solo il messaggio sul Tour ottimale (info rapida)"
+            If MessaggiOk = False Then Button9.Text = "Solo il messaggio sul Tour ottimale (info rapida)"
+            If MessaggiOk = True Then Button9.Text = "Messaggi su tutti i Tour trovati (info lenta)"
             If SceltaTsp = 12 Then Label5.Text = "Ricerca soluzione TSP simmetrico del TOUR OTTIMALE tra 12 città (Grafo K12)"
             If SceltaTsp = 13 Then Label5.Text = "Ricerca soluzione TSP simmetrico del TOUR OTTIMALE tra 13 città (Grafo K13)"
             If SceltaTsp = 14 Then Label5.Text = "Ricerca soluzione TSP simmetrico del TOUR OTTIMALE tra 14 città (Grafo K14)"
@@ -203,7 +204,8 @@ Brute Force not available."
             Button4.Text = "RANDOM TSP"
             Button5.Text = "VERIFY TSP WITH BRUTE FORCE"
             Button6.Text = "LIST OF DISTANCES FOR CHOSEN TSP"
-            Button9.Text = "Only a message for the optimal Tour (quick info)"
+            If MessaggiOk = False Then Button9.Text = "Only a message for the optimal Tour (quick info)"
+            If MessaggiOk = True Then Button9.Text = "Messages for all the Tours found (slow info)"
             If SceltaTsp = 12 Then Label5.Text = "Search for symmetric TSP of the OPTIMAL TOUR between 12 cities (Graph K12)"
             If SceltaTsp = 13 Then Label5.Text = "Search for symmetric TSP of the OPTIMAL TOUR between 13 cities (Graph K13)"
             If SceltaTsp = 14 Then Label5.Text = "Search for symmetric TSP of the OPTIMAL TOUR between 14 cities (Graph K14)"
@@ -978,10 +980,10 @@ about 130 secondi with a CPU INTEL I7 2,5 Ghz.")
                                                                                                         NumeroPermFB = (contador / 100000000) + contadorMil
                                                                                                         If Inglese = False Then
                                                                                                             MessageBox.Show("Miglior Tour finora: " & StringaArray & " (100,000=non trovato)" & vbNewLine & "La lunghezza di questo Tour è " & DistMin & " Km." & vbNewLine &
-                                                                                                             "Ho elaborato il : " & (Math.Round(7.692 * (i2 - 1))) & "% delle permutazioni, cioè " & NumeroPermFB & "x10^8")
+                                                                                                             "Ho elaborato il : " & (Math.Round(8.333 * (i2 - 1))) & "% delle permutazioni, cioè " & NumeroPermFB & "x10^8")
                                                                                                         Else
                                                                                                             MessageBox.Show("Best Tour up to now: " & StringaArray & " (100,000=not found)" & vbNewLine & "The length of this Tour is " & DistMin & " Km." & vbNewLine &
-                                                                                                             "I calculated the : " & (Math.Round(7.692 * (i2 - 1))) & "% of the permutations, cioè " & NumeroPermFB & "x10^8")
+                                                                                                             "I calculated the : " & (Math.Round(8.333 * (i2 - 1))) & "% of the permutations, cioè " & NumeroPermFB & "x10^8")
                                                                                                         End If
 
                                                                                                     End If
