@@ -559,12 +559,12 @@ it's not possible to watch the List.")
         Dim Ri As Integer
         Dim Rj As Integer
         Dim DistanzeCasuali As Integer
-        Dim Ciota As Integer
-        Dim Ciotol As Integer
+        Dim DistanzaMinima As Integer
+        Dim AmpiezzaIntervallo As Integer
         ' Shortest possible distance of this table: 48 to 80, since Next excludes its upper limit.
-        Ciota = Sorteggio.Next(48, 81)
+        DistanzaMinima = Sorteggio.Next(48, 81)
         ' Width of the range: 200 to 249.
-        Ciotol = Sorteggio.Next(200, 250)
+        AmpiezzaIntervallo = Sorteggio.Next(200, 250)
         ' Rows and columns above SceltaTsp keep their old values but are never read for this city
         ' count.
         For Ri = 1 To SceltaTsp
@@ -573,9 +573,9 @@ it's not possible to watch the List.")
                 ' Only the upper triangle is drawn, then mirrored, so the table stays symmetric
                 ' and the diagonal keeps its 0.
                 If Rj > Ri Then
-                    ' Distance in Ciota .. Ciota + Ciotol - 1. For example, Ciota 60 and Ciotol
-                    ' 220 give 60 to 279. Across all draws the range is 48 to 80 + 249 - 1 = 328.
-                    DistanzeCasuali = Sorteggio.Next(Ciota, Ciota + Ciotol)
+                    ' Distance in DistanzaMinima .. DistanzaMinima + AmpiezzaIntervallo - 1. For
+                    ' example, DistanzaMinima 60 and AmpiezzaIntervallo 220 give 60 to 279. Across all draws the range is 48 to 80 + 249 - 1 = 328.
+                    DistanzeCasuali = Sorteggio.Next(DistanzaMinima, DistanzaMinima + AmpiezzaIntervallo)
                     MatriceDistanze(Ri, Rj) = DistanzeCasuali
                     MatriceDistanze(Rj, Ri) = DistanzeCasuali
                 End If
