@@ -574,7 +574,8 @@ it's not possible to watch the List.")
                 ' and the diagonal keeps its 0.
                 If Rj > Ri Then
                     ' Distance in DistanzaMinima .. DistanzaMinima + AmpiezzaIntervallo - 1. For
-                    ' example, DistanzaMinima 60 and AmpiezzaIntervallo 220 give 60 to 279. Across all draws the range is 48 to 80 + 249 - 1 = 328.
+                    ' example, DistanzaMinima 60 and AmpiezzaIntervallo 220 give 60 to 279. Across
+                    ' all draws the range is 48 to 80 + 249 - 1 = 328.
                     DistanzeCasuali = Sorteggio.Next(DistanzaMinima, DistanzaMinima + AmpiezzaIntervallo)
                     MatriceDistanze(Ri, Rj) = DistanzeCasuali
                     MatriceDistanze(Rj, Ri) = DistanzeCasuali
